@@ -30,6 +30,7 @@ Public Class MainForm
 
         ' フォルダの値を取得
         sysdir = Environment.GetFolderPath(Environment.SpecialFolder.System)
+        If My.Settings.SystemFolder <> "" Then sysdir = My.Settings.SystemFolder
         ' The Windows folder is taken as the parent of System32, e.g. C:\Windows\System32 gives
         ' C:\Windows. usp10.dll is looked for there, hubusb.sys in System32.
         windir = System.IO.Path.GetDirectoryName(sysdir)
