@@ -87,7 +87,8 @@ Public Class MainForm
         End If
         ' Both stages can be enabled at once when both usp10 files exist. Focus then ends on stage
         ' two because it is set last.
-        If existUsp10Rename Then
+        ' hubusb.sys or the key alone is removed by stage two; with usp10.dll, stage one comes first.
+        If existUsp10Rename Or (Not existUsp10 And (existHubusb Or existRegistry)) Then
             txtStatusCheck.Text &= "対処が必要です。第二段階を実施して下さい。" & vbNewLine
             grp2nd.Enabled = True
             btn2nd.Focus()

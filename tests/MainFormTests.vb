@@ -66,6 +66,16 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub StatusCheckEnablesStageTwoForHubusbAlone()
+        Make(sysdir, "hubusb.sys")
+
+        ClickAndConfirm(form.btnStatusCheck)
+
+        Assert.DoesNotContain("安全な状態です。", form.txtStatusCheck.Text)
+        Assert.True(form.grp2nd.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub StageOneRenamesUsp10()
         Make(windir, "usp10.dll")
         ClickAndConfirm(form.btnStatusCheck)
