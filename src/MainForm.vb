@@ -116,8 +116,11 @@ Public Class MainForm
 
         If existUsp10 Then
             ' File.Move raises an exception instead of overwriting when usp10.txt already exists
-            ' in the Windows folder.
-            System.IO.File.Move(windir & "\" & fileUsp10, windir & "\" & fileUsp10Rename)
+            ' in the Windows folder, or without rights; the check below then reports the failure.
+            Try
+                System.IO.File.Move(windir & "\" & fileUsp10, windir & "\" & fileUsp10Rename)
+            Catch ex As Exception
+            End Try
             If System.IO.File.Exists(windir & "\" & fileUsp10) Then
                 txt1st.Text &= "usp10.dllファイルを名前変更することができませんでした。" & vbNewLine
                 txt1st.Text &= "問題が発生しました。" & vbNewLine
@@ -148,8 +151,13 @@ Public Class MainForm
         ' Stage two trusts the flag from the one status check, not stage one's rename in this run.
         ' Since the check button is then disabled, usp10.txt is only deleted after restarting and
         ' checking again.
+        ' A delete that fails (a locked file, no rights) raises an exception; the checks after each
+        ' delete report the failure.
         If existUsp10Rename Then
-            System.IO.File.Delete(windir & "\" & fileUsp10Rename)
+            Try
+                System.IO.File.Delete(windir & "\" & fileUsp10Rename)
+            Catch ex As Exception
+            End Try
             If System.IO.File.Exists(windir & "\" & fileUsp10Rename) Then
                 txt2nd.Text &= "usp10.txtファイルを削除することができませんでした。" & vbNewLine
                 txt2nd.Text &= "問題が発生しました。" & vbNewLine
@@ -160,7 +168,10 @@ Public Class MainForm
         End If
 
         If existHubusb Then
-            System.IO.File.Delete(sysdir & "\" & fileHubusb)
+            Try
+                System.IO.File.Delete(sysdir & "\" & fileHubusb)
+            Catch ex As Exception
+            End Try
             If System.IO.File.Exists(sysdir & "\" & fileHubusb) Then
                 txt2nd.Text &= "hubusb.sysファイルを削除することができませんでした。" & vbNewLine
                 txt2nd.Text &= "問題が発生しました。" & vbNewLine
@@ -175,7 +186,10 @@ Public Class MainForm
         If chkDeleteRegistry.Checked Then
             ' With False, a missing key raises no exception. Success is judged by reopening the
             ' key.
-            Registry.LocalMachine.DeleteSubKeyTree(subkeyPath & subkeyHubusb, False)
+            Try
+                Registry.LocalMachine.DeleteSubKeyTree(subkeyPath & subkeyHubusb, False)
+            Catch ex As Exception
+            End Try
             hubusbReg = Registry.LocalMachine.OpenSubKey(subkeyPath & subkeyHubusb, False)
             If Not hubusbReg Is Nothing Then
                 txt2nd.Text &= "hubusbレジストリを削除することができませんでした。" & vbNewLine

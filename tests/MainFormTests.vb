@@ -88,6 +88,18 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub StageOneReportsTheFailureWhenUsp10TxtExists()
+        Make(windir, "usp10.dll")
+        Make(windir, "usp10.txt")
+        ClickAndConfirm(form.btnStatusCheck)
+
+        form.btn1st.PerformClick()
+
+        Assert.True(System.IO.File.Exists(System.IO.Path.Combine(windir, "usp10.dll")))
+        Assert.Contains("usp10.dllファイルを名前変更することができませんでした。", form.txt1st.Text)
+    End Sub
+
+    <Fact>
     Public Sub StageTwoDeletesTheFilesAndTheCheckedKey()
         Make(windir, "usp10.txt")
         Make(sysdir, "hubusb.sys")
