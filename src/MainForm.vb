@@ -75,6 +75,7 @@ Public Class MainForm
         If Not hubusbReg Is Nothing Then
             txtStatusCheck.Text &= "hubusbレジストリが見つかりました。（要注意）" & vbNewLine
             existRegistry = True
+            hubusbReg.Close()
         Else
             txtStatusCheck.Text &= "hubusbレジストリは見つかりませんでした。（安全）" & vbNewLine
         End If
@@ -192,6 +193,7 @@ Public Class MainForm
             End Try
             hubusbReg = Registry.LocalMachine.OpenSubKey(subkeyPath & subkeyHubusb, False)
             If Not hubusbReg Is Nothing Then
+                hubusbReg.Close()
                 txt2nd.Text &= "hubusbレジストリを削除することができませんでした。" & vbNewLine
                 txt2nd.Text &= "問題が発生しました。" & vbNewLine
                 grp2nd.Enabled = False
