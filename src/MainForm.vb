@@ -15,7 +15,7 @@ Public Class MainForm
     Dim existHubusb As Boolean
     Dim existRegistry As Boolean
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' 初期設定
         grpStatusCheck.Enabled = True
